@@ -22,7 +22,8 @@ Public Class Form1
         If DataGridView1.SelectedRows.Count > 0 Then
             ' The cell name must match the InstanceId column added in PopulateDataGridView.
             Dim instanceId As String = DataGridView1.SelectedRows(0).Cells("InstanceId").Value.ToString()
-            DisableKeyboard(instanceId)
+            ' A failed command has shown its error, so no success is reported.
+            If Not DisableKeyboard(instanceId) Then Return
             ' Display a success message
             MessageBox.Show("Selected keyboard disabled. Restart required!", "Success", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Else
@@ -34,7 +35,7 @@ Public Class Form1
     Private Sub btnEnable_Click(sender As Object, e As EventArgs) Handles btnEnable.Click
         If DataGridView1.SelectedRows.Count > 0 Then
             Dim instanceId As String = DataGridView1.SelectedRows(0).Cells("InstanceId").Value.ToString()
-            EnableKeyboard(instanceId)
+            If Not EnableKeyboard(instanceId) Then Return
             ' Display a success message
             MessageBox.Show("Selected keyboard enabled & working!", "Success", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Else
@@ -46,7 +47,7 @@ Public Class Form1
     Private Sub LoadKeyboardDevices()
         ' Devices whose status is Unknown are left out of the list.
         Dim output As String = RunPowerShellCommand("Get-PnpDevice | Where-Object { $_.Class -eq 'Keyboard' -and $_.Status -ne 'Unknown' } | Select-Object InstanceId, FriendlyName, Status | ConvertTo-Csv -NoTypeInformation")
-        PopulateDataGridView(output)
+        PopulateDataGridView(If(output, ""))
     End Sub
 
     ' Populate the DataGridView with the keyboard devices
@@ -80,18 +81,18 @@ Public Class Form1
         DataGridView1.DataSource = dataTable
     End Sub
 
-    ' Disable the selected keyboard using its InstanceId
-    Private Sub DisableKeyboard(instanceId As String)
+    ' Disable the selected keyboard using its InstanceId; returns whether the command succeeded
+    Private Function DisableKeyboard(instanceId As String) As Boolean
         ' Doubled braces produce the literal braces of the PowerShell script block.
         Dim command As String = $"Get-PnpDevice | Where-Object {{ $_.InstanceId -eq '{EscapePowerShellLiteral(instanceId)}' }} | Disable-PnpDevice -Confirm:$false"
-        RunPowerShellCommand(command)
-    End Sub
+        Return RunPowerShellCommand(command) IsNot Nothing
+    End Function
 
-    ' Enable the selected keyboard using its InstanceId
-    Private Sub EnableKeyboard(instanceId As String)
+    ' Enable the selected keyboard using its InstanceId; returns whether the command succeeded
+    Private Function EnableKeyboard(instanceId As String) As Boolean
         Dim command As String = $"Get-PnpDevice | Where-Object {{ $_.InstanceId -eq '{EscapePowerShellLiteral(instanceId)}' }} | Enable-PnpDevice -Confirm:$false"
-        RunPowerShellCommand(command)
-    End Sub
+        Return RunPowerShellCommand(command) IsNot Nothing
+    End Function
 
     ' Double the quote characters so the value stays inside a single-quoted PowerShell string
     Private Shared Function EscapePowerShellLiteral(value As String) As String
@@ -113,24 +114,30 @@ Public Class Form1
             startInfo.Arguments = "-NoProfile -ExecutionPolicy Bypass -Command """ & command & """"
             startInfo.Verb = "runas"
             startInfo.RedirectStandardOutput = True
+            startInfo.RedirectStandardError = True
             startInfo.UseShellExecute = False
             startInfo.CreateNoWindow = True
 
-            Dim psProcess As New Process()
-            psProcess.StartInfo = startInfo
-            psProcess.Start()
+            Using psProcess As New Process()
+                psProcess.StartInfo = startInfo
+                psProcess.Start()
 
-            ' Read the output from the process
-            Dim output As String = psProcess.StandardOutput.ReadToEnd()
-            ' Drain the output before waiting, because waiting first can deadlock once the
-            ' redirected pipe buffer fills.
-            psProcess.WaitForExit()
+                ' The error output is read alongside, so that neither redirected pipe fills.
+                Dim errorOutput As Task(Of String) = psProcess.StandardError.ReadToEndAsync()
+                ' Read the output from the process
+                Dim output As String = psProcess.StandardOutput.ReadToEnd()
+                ' Drain the output before waiting, because waiting first can deadlock once the
+                ' redirected pipe buffer fills.
+                psProcess.WaitForExit()
+                ' A failed command, such as one refused for lack of rights, exits with a non-zero code.
+                If psProcess.ExitCode <> 0 Then Throw New Exception(errorOutput.Result)
 
-            Return output
+                Return output
+            End Using
         Catch ex As Exception
             MessageBox.Show("Error executing PowerShell command: " & ex.Message)
-            ' Callers get an empty string rather than an exception.
-            Return ""
+            ' Callers get Nothing rather than an exception.
+            Return Nothing
         End Try
     End Function
 

@@ -88,6 +88,15 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
+    Public Sub AFailedCommandShowsTheErrorAndNoSuccess()
+        Start(Keypad)
+        ' The stand-in fails, exiting with 1, once no device table is named.
+        Environment.SetEnvironmentVariable("KEYPAD_DEVICES", Nothing)
+        Assert.Equal({""}, Press("btnDisable", 0))
+        Assert.Equal({""}, Press("btnEnable", 0))
+    End Sub
+
+    <Fact>
     Public Sub PowerShellMissingShowsTheErrorAndAnEmptyList()
         Environment.SetEnvironmentVariable("PATH", searchPath)
         Assert.Equal({""}, Start(Keypad))
