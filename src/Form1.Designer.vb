@@ -70,6 +70,7 @@ Partial Class Form1
         Me.DataGridView1.Location = New System.Drawing.Point(42, 52)
         Me.DataGridView1.Name = "DataGridView1"
         Me.DataGridView1.ReadOnly = True
+        Me.DataGridView1.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
         Me.DataGridView1.Size = New System.Drawing.Size(717, 196)
         Me.DataGridView1.TabIndex = 3
         '

@@ -28,7 +28,7 @@ Public Class Form1Tests
         Return Answer(AddressOf form.Show)
     End Function
 
-    ' Selects the grid's row (none for -1) by its header, then presses the button.
+    ' Selects the grid's row (none for -1), then presses the button.
     Private Function Press(button As String, row As Integer) As List(Of String)
         Grid().ClearSelection()
         If row >= 0 Then Grid().Rows(row).Selected = True
