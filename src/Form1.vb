@@ -1,8 +1,8 @@
 Public Class Form1
     Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Dim versionFp As FileVersionInfo = FileVersionInfo.GetVersionInfo(Application.ExecutablePath)
+        Dim versionInfo As FileVersionInfo = FileVersionInfo.GetVersionInfo(Application.ExecutablePath)
 
-        Me.Text = "Keypad Toggler " & versionFp.FileVersion
+        Me.Text = "Keypad Toggler " & versionInfo.FileVersion
 
         CenterToScreen()
 
